@@ -1334,7 +1334,7 @@ Public Class FrmMain
             End If
 
             ' Copying the active configuration onto itself is refused and the dialog opens again.
-            If str = (My.Settings.MyTelleVoFolder & "\Configuration.dat") Then
+            If Path.GetFullPath(str) = Path.GetFullPath(My.Settings.MyTelleVoFolder & "\Configuration.dat") Then
                 MessageBox.Show("To and From File and location can not be the same", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 If System.IO.File.Exists(str) Then
