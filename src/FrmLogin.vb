@@ -59,8 +59,9 @@ Public Class FrmLogin
         Try
 
             ' Both stored master values are decrypted on every attempt, and both the name and the
-            ' password must match exactly.
-            If UserName = DecryptString(My.Settings.MasterUserName, MasterPassPhrase) And Password = DecryptString(My.Settings.MasterPassword, MasterPassPhrase) Then
+            ' password must match exactly. DecryptString gives "" for a stored value that does not
+            ' decrypt, so blank entries are refused rather than matched against it.
+            If UserName <> "" And Password <> "" And UserName = DecryptString(My.Settings.MasterUserName, MasterPassPhrase) And Password = DecryptString(My.Settings.MasterPassword, MasterPassPhrase) Then
 
                 Return True
             Else
