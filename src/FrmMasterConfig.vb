@@ -566,7 +566,7 @@ Public Class FrmMasterConfig
         FormChanged = True
         SetupCrossRefs.Add(NewSetupCrossRef)
         LoadComboBox(SetupCrossRefs)
-        DataGridView1.Refresh()
+        BindSetupCrossRefs.ResetBindings(False)
 
     End Sub
 
@@ -652,9 +652,9 @@ Public Class FrmMasterConfig
 
         Dim rowIndexToRemove As Integer = DataGridView1.SelectedRows(0).Index
 
-        ' The row is removed through the grid bound to BindingSource. FormChanged is not set here,
+        ' The row is removed through the BindingSource behind the grid. FormChanged is not set here,
         ' and the close-time JSON comparison is what notices it.
-        DataGridView1.Rows.RemoveAt(rowIndexToRemove)
+        BindSetupCrossRefs.RemoveAt(rowIndexToRemove)
 
         DataGridView1.Refresh()
 
