@@ -150,17 +150,28 @@ Friend Module Driver
         Dim NextAnswer = 0
         Dim Started = DateTime.Now
         Dim SeenOnTop As New HashSet(Of String)
+        Dim Pending = False
+        Dim Failures As New List(Of Exception)
         Using Tick As New Timer With {.Interval = 50}
             AddHandler Tick.Tick, Sub()
                                       Dim Top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(Shown) Shown.Visible)
                                       If Top Is Nothing Then Return
                                       SeenOnTop.Add(Top.GetType().FullName)
-                                      If NextAnswer < Answers.Length AndAlso Answers(NextAnswer).Matches(Top) Then
+                                      If Not Pending AndAlso NextAnswer < Answers.Length AndAlso Answers(NextAnswer).Matches(Top) Then
                                           ' Given from the message queue, not from this tick, so that a form it opens
                                           ' can be answered by the next tick.
                                           Dim Given = Answers(NextAnswer)
                                           NextAnswer += 1
-                                          Top.BeginInvoke(Sub() Given.Act(Top))
+                                          Pending = True
+                                          Top.BeginInvoke(Sub()
+                                                              Pending = False
+                                                              Try
+                                                                  Given.Act(Top)
+                                                              Catch Failure As Exception
+                                                                  Failures.Add(Failure)
+                                                                  Top.Close()
+                                                              End Try
+                                                          End Sub)
                                       ElseIf (DateTime.Now - Started).TotalSeconds > 20 AndAlso Top.Modal Then
                                           Top.Close()
                                       End If
@@ -172,6 +183,7 @@ Friend Module Driver
                 Application.DoEvents()
             End While
         End Using
+        If Failures.Any() Then Throw New Exception("an answer failed", Failures(0))
         Assert.True(NextAnswer = Answers.Length, "answered " & NextAnswer & " of " & Answers.Length & "; messages: " & String.Join(" / ", Messages) & "; forms: " & String.Join(", ", SeenOnTop))
         Return Messages
     End Function

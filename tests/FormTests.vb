@@ -14,6 +14,16 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub AStartWithAMissingFolderOpensUserConfiguration()
+        Directory.Delete(Path.Combine(Documents, "iRacing", "replay"))
+        Settings().MyReplayFolder = ""
+
+        Drive(Sub() Forms().FrmMain.Show(), OnForm(Of Global.TelleVo.FrmUserConfiguration)(Sub(Shown) Shown.Close()))
+
+        Assert.Equal("", Settings().MyReplayFolder)
+    End Sub
+
+    <Fact>
     Public Sub UserConfigurationSavesTheFolderPickedAndTheDebugTick()
         Settings().MyReplayFolder = ""
 
