@@ -18,12 +18,13 @@ Public Class MasterTests
         CloseAll()
     End Sub
 
-    Private Function Login(UserName As String, Password As String, Optional RememberMe As Boolean = False) As Answer
+    ''' <summary>Types into the login window, then clicks Login, or Cancel.</summary>
+    Private Function Login(UserName As String, Password As String, Optional RememberMe As Boolean = False, Optional Cancel As Boolean = False) As Answer
         Return OnForm(Of Global.TelleVo.FrmLogin)(Sub(Shown)
                                                       Shown.TxtUserName.Text = UserName
                                                       Shown.TxtPassword.Text = Password
                                                       Shown.ChkRememberMe.Checked = RememberMe
-                                                      Shown.BtnLogin.PerformClick()
+                                                      If Cancel Then Shown.BtnCancel.PerformClick() Else Shown.BtnLogin.PerformClick()
                                                   End Sub)
     End Function
 
@@ -36,13 +37,7 @@ Public Class MasterTests
 
     <Fact>
     Public Sub RememberMeStoresThePairEncrypted()
-        Drive(Sub() Forms().FrmLogin.OpenFrmLogin(),
-              OnForm(Of Global.TelleVo.FrmLogin)(Sub(Shown)
-                                                     Shown.TxtUserName.Text = "someone"
-                                                     Shown.TxtPassword.Text = "secret"
-                                                     Shown.ChkRememberMe.Checked = True
-                                                     Shown.BtnCancel.PerformClick()
-                                                 End Sub))
+        Drive(Sub() Forms().FrmLogin.OpenFrmLogin(), Login("someone", "secret", RememberMe:=True, Cancel:=True))
 
         Assert.True(Settings().RememberUserAndPassword)
         Assert.NotEqual("someone", Settings().MyUserName)
