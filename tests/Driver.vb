@@ -39,7 +39,8 @@ Friend Module Driver
 
     ''' <summary>
     ''' A fresh start: the simulator's folders under Documents, a Configuration.dat with two NASCAR
-    ''' folders and one AMG-GT4 folder, and the folder settings blank so the start fills them.
+    ''' folders, one AMG-GT4 folder and a FERRARI folder that does not exist, and the folder settings
+    ''' blank so the start fills them.
     ''' </summary>
     Friend Sub FreshDocuments()
         For Each Folder In {"iRacing", "StintAnalyzer", "TelleVo"}
@@ -80,7 +81,7 @@ Friend Module Driver
         Return Main
     End Function
 
-    ''' <summary>A pack as a vendor ships it: two setups at the top and a nested zip with the rest.</summary>
+    ''' <summary>A zip under Documents holding the given "name=content" entries.</summary>
     Friend Function MakePack(Name As String, ParamArray Entries() As String) As String
         Dim Pack = Path.Combine(Documents, Name)
         If File.Exists(Pack) Then File.Delete(Pack)
