@@ -124,10 +124,15 @@ Friend Module Driver
         Return New Answer With {.Matches = Function(Shown) TypeOf Shown Is T, .Act = Sub(Shown) Act(DirectCast(Shown, T))}
     End Function
 
+    ''' <summary>The form Mono shows for the file and folder dialogs.</summary>
+    Private Function IsCommonDialog(Shown As Form) As Boolean
+        Return Shown.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm"
+    End Function
+
     ''' <summary>An open-file dialog: the path is typed into its file name box and Open is clicked.</summary>
     Friend Function PickFile(Dialog As FileDialog, FileName As String) As Answer
         Return New Answer With {
-            .Matches = Function(Shown) Shown.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm",
+            .Matches = AddressOf IsCommonDialog,
             .Act = Sub(Shown)
                        Dim Fields = GetType(FileDialog)
                        DirectCast(Fields.GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog), ComboBox).Text = FileName
@@ -137,7 +142,7 @@ Friend Module Driver
 
     ''' <summary>The folder picker: OK on the folder it opened at.</summary>
     Friend Function PickFolder() As Answer
-        Return New Answer With {.Matches = Function(Shown) Shown.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm", .Act = Sub(Shown) ClickButton(Shown, "OK")}
+        Return New Answer With {.Matches = AddressOf IsCommonDialog, .Act = Sub(Shown) ClickButton(Shown, "OK")}
     End Function
 
     Friend Messages As New List(Of String)
