@@ -105,8 +105,8 @@ Public Class FrmMain
 
     ''' <summary>
     ''' Expects Configuration.dat in Documents\TelleVo that decrypts with MasterPassPhrase to a JSON
-    ''' list of SetupCrossRef. Nothing is caught here, so a read, decrypt or JSON failure goes to
-    ''' the caller.
+    ''' list of SetupCrossRef. A missing or unreadable file, as on a first start, leaves the list
+    ''' empty.
     ''' </summary>
     Public Sub LoadConfigurationFile()
         'Load stored configuration file and decrypt it
@@ -115,10 +115,13 @@ Public Class FrmMain
         'Clear SetupCrossRefs
         SetupCrossRefs = New List(Of SetupCrossRef)
 
-        Dim ConfigString = My.Computer.FileSystem.ReadAllText(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\TelleVo\Configuration.dat")
-        ConfigString = DecryptString(ConfigString, MasterPassPhrase)
-        SetupCrossRefs = JsonConvert.DeserializeObject(Of List(Of SetupCrossRef))(ConfigString)
-
+        Try
+            Dim ConfigString = My.Computer.FileSystem.ReadAllText(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\TelleVo\Configuration.dat")
+            ConfigString = DecryptString(ConfigString, MasterPassPhrase)
+            SetupCrossRefs = JsonConvert.DeserializeObject(Of List(Of SetupCrossRef))(ConfigString)
+        Catch ex As Exception
+            'There was an error loading the configuration file
+        End Try
 
     End Sub
 #End Region
@@ -437,7 +440,9 @@ Public Class FrmMain
                 'if it's a .zip file
                 If System.IO.Path.GetExtension(sub_folder).ToUpper = ".ZIP" Then
                     UnzipEachFile(sub_folder, TempFolder, True)
-                    ReturnCount += 1
+                    ' A zip that failed to unpack is not deleted and not counted, or the caller's
+                    ' passes would find it again and never end.
+                    If Not System.IO.File.Exists(sub_folder) Then ReturnCount += 1
                 End If
             Next
 
@@ -835,7 +840,7 @@ Public Class FrmMain
     End Function
     ''' <summary>
     ''' Copies one file from TempFolder into a folder taken from My.Settings. A blank folder setting
-    ''' returns False.
+    ''' or a folder that does not exist returns False.
     ''' </summary>
     Private Function MoveFileToOtherFolder(File As String, OtherFolderPath As String)
         WriteToDebugListBox("Move File to Other Folder: " & OtherFolderPath & "\" & File)
@@ -855,7 +860,8 @@ Public Class FrmMain
                 My.Computer.FileSystem.CopyFile(TempFolder & "\" & File, OtherFolderPath & "\" & Path.GetFileName(File), FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
 
             Else
-                'Does not exist, do nothing
+                'Does not exist, nothing imported
+                Return False
             End If
         Catch ex As Exception
             'Catch and report any errors
@@ -1338,6 +1344,17 @@ Public Class FrmMain
                 MessageBox.Show("To and From File and location can not be the same", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 If System.IO.File.Exists(str) Then
+                    ' The file must decrypt and parse before it may overwrite the active
+                    ' configuration; an invalid one is refused and the dialog opens again.
+                    Dim NewSetupCrossRefs As List(Of SetupCrossRef) = Nothing
+                    Try
+                        NewSetupCrossRefs = JsonConvert.DeserializeObject(Of List(Of SetupCrossRef))(DecryptString(My.Computer.FileSystem.ReadAllText(str), MasterPassPhrase))
+                    Catch ex As Exception
+                    End Try
+                    If NewSetupCrossRefs Is Nothing Then
+                        MessageBox.Show("The Configuration.dat file is invalid", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Continue Do
+                    End If
                     ' Overwrites the active configuration, then reloads it so the new cross
                     ' references apply at once.
                     My.Computer.FileSystem.CopyFile(str, My.Settings.MyTelleVoFolder & "\Configuration.dat",

@@ -31,6 +31,13 @@ Public Class MainTests
         Assert.Equal(Documents & "\TelleVo", Settings().MyTelleVoFolder)
         Assert.Equal(4, DirectCast(PrivateField(Main, "SetupCrossRefs"), List(Of SetupCrossRef)).Count)
         Assert.True(Directory.Exists(CStr(PrivateField(Main, "TempFolder"))))
+
+        ' A first start before any configuration file is installed.
+        CloseAll()
+        File.Delete(Path.Combine(TelleVoFolder, "Configuration.dat"))
+        Forms().FrmMain.Show()
+        Assert.Empty(DirectCast(PrivateField(Forms().FrmMain, "SetupCrossRefs"), List(Of SetupCrossRef)))
+        Assert.True(Directory.Exists(CStr(PrivateField(Forms().FrmMain, "TempFolder"))))
     End Sub
 
     <Fact>
@@ -54,6 +61,24 @@ Public Class MainTests
         Assert.False(File.Exists(Path.Combine(Temp, "inner.zip")))
         Dim Listed = Main.TreeViewList.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(Kind) Kind.Nodes.Cast(Of TreeNode)).Select(Function(Node) Node.Text)
         Assert.DoesNotContain("readme.txt", Listed)
+    End Sub
+
+    <Fact>
+    Public Sub ACorruptNestedZipIsReportedOnceAndTheRestIsListed()
+        Dim Temp = CStr(PrivateField(Main, "TempFolder"))
+        Dim Stopped = False
+        ' Were the corrupt zip counted as unpacked, the passes over the temp folder would not end:
+        ' taking it away after five seconds stops them, and fails the test.
+        Using Watchdog As New Threading.Timer(Sub(State)
+                                                  Stopped = True
+                                                  File.Delete(Path.Combine(Temp, "bad.zip"))
+                                              End Sub, Nothing, 5000, Threading.Timeout.Infinite)
+            Dim Shown = Drive(Sub() Main.BtnOpenZentelorDataPack.PerformClick(), PickFile(Main.OpenFileDialog1, MakePack("corrupt.zip", "bad.zip=not a zip", "AMG-GT4 race.sto=a")), Box("OK"))
+            Assert.StartsWith("Error Occured", Shown.Single())
+        End Using
+
+        Assert.False(Stopped)
+        Assert.Equal("Total Files Extracted: 1", Main.LblTotalFilesExtracted.Text)
     End Sub
 
     <Fact>
@@ -100,8 +125,9 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub ASetupWhoseCarFolderIsMissingIsReportedAsFailed()
-        OpenPack(MakePack("ferrari.zip", "FERRARI sprint.sto=f", "UNKNOWN car.sto=u"))
+    Public Sub AFileWhoseFolderIsMissingIsReportedAsFailed()
+        OpenPack(MakePack("ferrari.zip", "FERRARI sprint.sto=f", "UNKNOWN car.sto=u", "lap.rpy=r"))
+        Directory.Delete(Path.Combine(Documents, "iRacing", "replay"))
         Main.TreeViewList.Nodes(0).Checked = True
 
         Dim Summary = Drive(Sub() Main.BtnImportToiRacing.PerformClick(), Box("OK")).Single()
@@ -110,10 +136,11 @@ Public Class MainTests
         Assert.Contains("Setups that failed to import:" & vbNewLine, Summary)
         Assert.Contains("FERRARI sprint.sto", Summary)
         Assert.Contains("UNKNOWN car.sto", Summary)
+        Assert.Contains("lap.rpy", Summary)
     End Sub
 
     <Fact>
-    Public Sub LoadingAConfigurationFromThisComputerInstallsItButNotTheActiveFileItself()
+    Public Sub LoadingAConfigurationFromThisComputerInstallsAValidOneButNotTheActiveFileItself()
         Dim Picked = Path.Combine(Documents, "Downloads", "Configuration.dat")
         Directory.CreateDirectory(Path.GetDirectoryName(Picked))
         File.WriteAllText(Picked, ConfigurationText("NEW|newcar"))
@@ -121,6 +148,13 @@ Public Class MainTests
 
         Assert.Equal({"To and From File and location can not be the same"},
                      Drive(Sub() Main.LoadNewConfigurationToolStripMenuItem.PerformClick(), PickFile(Main.OpenFileDialog1, Active), Box("OK"), PickFile(Main.OpenFileDialog1, Nothing)))
+        Dim Invalid = Path.Combine(Documents, "Invalid", "Configuration.dat")
+        Directory.CreateDirectory(Path.GetDirectoryName(Invalid))
+        File.WriteAllText(Invalid, "not a configuration")
+        Dim Before = File.ReadAllText(Active)
+        Assert.Equal({"The Configuration.dat file is invalid"},
+                     Drive(Sub() Main.LoadNewConfigurationToolStripMenuItem.PerformClick(), PickFile(Main.OpenFileDialog1, Invalid), Box("OK"), PickFile(Main.OpenFileDialog1, Nothing)))
+        Assert.Equal(Before, File.ReadAllText(Active))
         Assert.Equal({"New Configuration File Installed."},
                      Drive(Sub() Main.LoadNewConfigurationToolStripMenuItem.PerformClick(), PickFile(Main.OpenFileDialog1, Picked), Box("OK")))
 
