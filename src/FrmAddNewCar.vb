@@ -101,10 +101,10 @@ Public Class FrmAddNewCar
             For i = 0 To SetupCrossRefs.Count - 1
                 Dim gSetupFolder = New DirectoryInfo(TxtSetupFolder.Text).Name
                 Dim gUniqueKey = TxtCarAbbreviation.Text & " - " & gSetupFolder
-                ' SetupCrossRef still has the abbreviation from before the edit, because Save has
-                ' not assigned the new values yet. This stops the entry being edited from clashing
-                ' with itself.
-                If SetupCrossRef.CarAbbreviation = SetupCrossRefs(i).CarAbbreviation Then Continue For 'Skip same
+                ' SetupCrossRef still has the abbreviation and folder from before the edit, because
+                ' Save has not assigned the new values yet. This stops the entry being edited from
+                ' clashing with itself, while other entries with the same abbreviation are checked.
+                If SetupCrossRef.CarAbbreviation = SetupCrossRefs(i).CarAbbreviation And SetupCrossRef.CarSetupFolder = SetupCrossRefs(i).CarSetupFolder Then Continue For 'Skip same
                 If New DirectoryInfo(TxtSetupFolder.Text).Name = SetupCrossRefs(i).CarSetupFolder Then
                     MessageBox.Show("This Setup Folder has already been setup under car abbrev " & SetupCrossRefs(i).CarAbbreviation & ". Either Delete the duplicate or change the Setup Folder.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False

@@ -32,7 +32,9 @@ Public Class FrmLogin
             ' Set before Close so FrmLogin_Closing can see a successful login.
             IsValidUserNameAndPassword = True
 
-            ' The master configuration window opens before this form closes.
+            ' Hidden only once the check has passed, so a refused attempt leaves the form open for
+            ' another try. The master configuration window opens before this form closes.
+            Me.Hide()
             FrmMasterConfig.OpenFrmMasterConfig()
 
             Me.Close()
@@ -49,8 +51,6 @@ Public Class FrmLogin
 
     Private Sub BtnLogin_Click(sender As Object, e As EventArgs) Handles BtnLogin.Click
 
-        ' The form is hidden before the check. Login from the Enter key does not hide it first.
-        Me.Hide()
         Login()
 
     End Sub

@@ -13,11 +13,11 @@ Public Class FrmMasterConfig
     Dim IsMouseDown As Boolean = False
     Dim OffSet As Point
     Dim SaveCurrentScreenPos As Point
-    Dim SetupCrossRefs As List(Of SetupCrossRef)
+    Dim SetupCrossRefs As New List(Of SetupCrossRef)
     Dim BindSetupCrossRefs As BindingSource
     Dim LastSelected As String
     Dim FormChanged As Boolean = False
-    Dim SaveSetupCrossRefJson As String
+    Dim SaveSetupCrossRefJson As String = "[]"
 
     Public Sub OpenFrmMasterConfig()
         ' This is modal and returns only after the form has closed.
@@ -86,8 +86,8 @@ Public Class FrmMasterConfig
             SaveSetupCrossRefJson = SetupCrossRefRAW
 
             ' Any read, decrypt or parse failure is caught silently and leaves SetupCrossRefs as
-            ' it was.
-            SetupCrossRefs = JsonConvert.DeserializeObject(Of List(Of SetupCrossRef))(SetupCrossRefRAW)
+            ' it was: an empty list, which the "[]" kept as the last saved JSON matches.
+            SetupCrossRefs = If(JsonConvert.DeserializeObject(Of List(Of SetupCrossRef))(SetupCrossRefRAW), SetupCrossRefs)
         Catch ex As Exception
 
         End Try
@@ -183,10 +183,10 @@ Public Class FrmMasterConfig
             ' nothing changes.
             If SetupCrossRefs(S).CarSetupFolder = LastSelected Then
                 SetupCrossRefs(S).CarSetupFolder = TxtCarSetupFolder.Text
-                SetupCrossRefs(S).CarAbbreviation = ComboBox1.Text
+                ' The combo shows the UniqueKey, so the record keeps its own abbreviation.
                 ' UniqueKey is built as abbreviation + " - " + folder, for example "ABC" and
                 ' "Setups" give "ABC - Setups".
-                SetupCrossRefs(S).UniqueKey = ComboBox1.Text + " - " + TxtCarSetupFolder.Text
+                SetupCrossRefs(S).UniqueKey = SetupCrossRefs(S).CarAbbreviation + " - " + TxtCarSetupFolder.Text
                 Exit For
             End If
         Next
@@ -631,7 +631,8 @@ Public Class FrmMasterConfig
 
     Private Sub BtnCopyToClipboard_Click(sender As Object, e As EventArgs) Handles BtnCopyToClipboard.Click
         Clipboard.Clear()
-        Clipboard.SetText(TxtConfigJson.Text)
+        ' SetText refuses empty text; an empty box leaves the clipboard cleared.
+        If TxtConfigJson.Text <> "" Then Clipboard.SetText(TxtConfigJson.Text)
         ' The WScript.Shell popup closes itself after 1 second.
         CreateObject("WScript.Shell").Popup("Text Copied to Clipboard", 1, "Clipboard")
     End Sub

@@ -30,8 +30,9 @@ Public Class MasterTests
 
     <Fact>
     Public Sub AWrongOrBlankLoginIsRefused()
-        Assert.Equal({"Invalid Username/Password"}, Drive(Sub() Forms().FrmLogin.OpenFrmLogin(), Login("someone", "wrong"), Box("OK")))
-        Assert.Equal({"Invalid Username/Password"}, Drive(Sub() Forms().FrmLogin.OpenFrmLogin(), Login("", ""), Box("OK")))
+        ' The login stays open after a refusal, for another try.
+        Assert.Equal({"Invalid Username/Password", "Invalid Username/Password"},
+                     Drive(Sub() Forms().FrmLogin.OpenFrmLogin(), Login("someone", "wrong"), Box("OK"), Login("", ""), Box("OK"), Login("", "", Cancel:=True)))
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(Shown) TypeOf Shown Is Global.TelleVo.FrmMasterConfig)
     End Sub
 
@@ -84,6 +85,20 @@ Public Class MasterTests
     End Sub
 
     <Fact>
+    Public Sub WithoutAConfigurationFileTheMasterStartsFromAnEmptyList()
+        File.Delete(Active)
+
+        Assert.Empty(Drive(Sub() Forms().FrmMasterConfig.OpenFrmMasterConfig(),
+                           OnForm(Of Global.TelleVo.FrmMasterConfig)(Sub(Master) Master.BtnCancel.PerformClick())))
+        Drive(Sub() Forms().FrmMasterConfig.OpenFrmMasterConfig(),
+              OnForm(Of Global.TelleVo.FrmMasterConfig)(Sub(Master) Master.BtnAddNewCar.PerformClick()),
+              AddCar("PORSCHE", "porsche992cup"),
+              OnForm(Of Global.TelleVo.FrmMasterConfig)(Sub(Master) Master.BtnSave.PerformClick()))
+
+        Assert.Contains("""UniqueKey"":""PORSCHE - porsche992cup""", ReadConfiguration(Active))
+    End Sub
+
+    <Fact>
     Public Sub ClosingWithUnsavedChangesAsksFirst()
         Dim Before = File.ReadAllText(Active)
 
@@ -102,7 +117,9 @@ Public Class MasterTests
     <Fact>
     Public Sub AddNewCarRefusesBlankMissingAndTakenFoldersButEditDoesNotClashWithItself()
         Dim Cars = New List(Of SetupCrossRef) From {
-            New SetupCrossRef With {.CarAbbreviation = "AMG-GT4", .CarSetupFolder = "mercedesamggt4", .UniqueKey = "AMG-GT4 - mercedesamggt4"}}
+            New SetupCrossRef With {.CarAbbreviation = "AMG-GT4", .CarSetupFolder = "mercedesamggt4", .UniqueKey = "AMG-GT4 - mercedesamggt4"},
+            New SetupCrossRef With {.CarAbbreviation = "NASCAR", .CarSetupFolder = "stockcars camaro", .UniqueKey = "NASCAR - stockcars camaro"},
+            New SetupCrossRef With {.CarAbbreviation = "NASCAR", .CarSetupFolder = "stockcars mustang", .UniqueKey = "NASCAR - stockcars mustang"}}
 
         Dim Refusals = Drive(Sub() Forms().FrmAddNewCar.OpenFrmAddNewCar(Cars, Nothing, "Add"),
                              AddCar("", "porsche992cup"), Box("OK"),
@@ -119,5 +136,11 @@ Public Class MasterTests
         Dim Edited As SetupCrossRef = Nothing
         Assert.Empty(Drive(Sub() Edited = Forms().FrmAddNewCar.OpenFrmAddNewCar(Cars, Cars(0), "Edit"), AddCar("AMG-GT4", "mercedesamggt4")))
         Assert.Equal("AMG-GT4 - mercedesamggt4", Edited.UniqueKey)
+
+        ' The editor hands over a copy of the row, and another entry shares its abbreviation.
+        Dim Camaro As New SetupCrossRef With {.CarAbbreviation = "NASCAR", .CarSetupFolder = "stockcars camaro", .UniqueKey = "NASCAR - stockcars camaro"}
+        Assert.Equal({"This Setup Folder has already been setup under car abbrev NASCAR. Either Delete the duplicate or change the Setup Folder."},
+                     Drive(Sub() Forms().FrmAddNewCar.OpenFrmAddNewCar(Cars, Camaro, "Edit"), AddCar("NASCAR", "stockcars mustang"), Box("OK"),
+                           OnForm(Of Global.TelleVo.FrmAddNewCar)(Sub(Shown) Shown.BtnCancel.PerformClick())))
     End Sub
 End Class
