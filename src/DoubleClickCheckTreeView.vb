@@ -46,10 +46,14 @@ Public Class DoubleClickCheckTreeView
             ' Only a double-click on the checkbox is consumed, and returning skips the base
             ' double-click handling.
             If hitInfo.Node IsNot Nothing AndAlso hitInfo.Location = TreeViewHitTestLocations.StateImage Then
-                ' ByMouse makes handlers and OnAfterCheck treat this as a user click.
-                OnBeforeCheck(New TreeViewCancelEventArgs(hitInfo.Node, False, TreeViewAction.ByMouse))
-                hitInfo.Node.Checked = Not hitInfo.Node.Checked
-                OnAfterCheck(New TreeViewEventArgs(hitInfo.Node, TreeViewAction.ByMouse))
+                ' ByMouse makes handlers and OnAfterCheck treat this as a user click. A BeforeCheck
+                ' handler that sets Cancel keeps the node as it was.
+                Dim BeforeCheck As New TreeViewCancelEventArgs(hitInfo.Node, False, TreeViewAction.ByMouse)
+                OnBeforeCheck(BeforeCheck)
+                If Not BeforeCheck.Cancel Then
+                    hitInfo.Node.Checked = Not hitInfo.Node.Checked
+                    OnAfterCheck(New TreeViewEventArgs(hitInfo.Node, TreeViewAction.ByMouse))
+                End If
 
                 m.Result = IntPtr.Zero
                 Return

@@ -289,7 +289,8 @@ Public Class FrmDebug
         Next
 
         ' Items are joined with line breaks, so 3 items give 2 separators and no trailing newline.
-        Clipboard.SetText(String.Join(Environment.NewLine, DebugListBox.SelectedItems.Cast(Of String).ToArray()))
+        ' SetText refuses empty text; an empty list leaves the clipboard cleared.
+        If DebugListBox.Items.Count > 0 Then Clipboard.SetText(String.Join(Environment.NewLine, DebugListBox.SelectedItems.Cast(Of String).ToArray()))
 
         ' Deselects every row afterwards so the user's view returns to an empty selection.
         For i As Integer = 0 To (DebugListBox.Items.Count - 1)
