@@ -150,42 +150,42 @@ Public Class FrmAddNewCar
                 End If
                 ' 13 to 17 and 10 to 12 are the Win32 hit-test codes for corners and edges.
                 ' Returning them lets Windows resize this borderless form.
-                m.Result = CType(13, IntPtr)
+                m.Result = CType(HTTOPLEFT, IntPtr)
             ElseIf TopRightForm(Me).X >= mp.X - 5 And TopRightForm(Me).X <= mp.X + 5 And TopRightForm(Me).Y >= mp.Y - 5 And TopRightForm(Me).Y <= mp.Y + 5 Then
                 If IsMouseDown Then
                     WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(14, IntPtr)
+                m.Result = CType(HTTOPRIGHT, IntPtr)
             ElseIf BottomLeftForm(Me).Contains(mp) Then
                 If IsMouseDown Then
                     WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(16, IntPtr)
+                m.Result = CType(HTBOTTOMLEFT, IntPtr)
             ElseIf BottomRightForm(Me).Contains(mp) Then
                 If IsMouseDown Then
                     WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(17, IntPtr)
+                m.Result = CType(HTBOTTOMRIGHT, IntPtr)
             ElseIf TopForm(Me).Contains(mp) Then
                 If IsMouseDown Then
                     WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(12, IntPtr)
+                m.Result = CType(HTTOP, IntPtr)
             ElseIf LeftForm(Me).Contains(mp) Then
                 If IsMouseDown Then
                     WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(10, IntPtr)
+                m.Result = CType(HTLEFT, IntPtr)
             ElseIf RightForm(Me).Contains(mp) Then
                 If IsMouseDown Then
                     WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(11, IntPtr)
+                m.Result = CType(HTRIGHT, IntPtr)
             ElseIf BottomForm(Me).Contains(mp) Then
                 If IsMouseDown Then
                     WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(15, IntPtr)
+                m.Result = CType(HTBOTTOM, IntPtr)
             End If
         End If
     End Sub

@@ -48,42 +48,42 @@ Public Class FrmDebug
                 If IsMouseDown Then
                     Me.WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(13, IntPtr)
+                m.Result = CType(HTTOPLEFT, IntPtr)
             ElseIf TopRightForm(Me).X >= p.X - 5 And TopRightForm(Me).X <= p.X + 5 And TopRightForm(Me).Y >= p.Y - 5 And TopRightForm(Me).Y <= p.Y + 5 Then
                 If IsMouseDown Then
                     Me.WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(14, IntPtr)
+                m.Result = CType(HTTOPRIGHT, IntPtr)
             ElseIf BottomLeftForm(Me).Contains(p) Then
                 If IsMouseDown Then
                     Me.WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(16, IntPtr)
+                m.Result = CType(HTBOTTOMLEFT, IntPtr)
             ElseIf BottomRightForm(Me).Contains(p) Then
                 If IsMouseDown Then
                     Me.WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(17, IntPtr)
+                m.Result = CType(HTBOTTOMRIGHT, IntPtr)
             ElseIf TopForm(Me).Contains(p) Then
                 If IsMouseDown Then
                     Me.WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(12, IntPtr)
+                m.Result = CType(HTTOP, IntPtr)
             ElseIf LeftForm(Me).Contains(p) Then
                 If IsMouseDown Then
                     Me.WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(10, IntPtr)
+                m.Result = CType(HTLEFT, IntPtr)
             ElseIf RightForm(Me).Contains(p) Then
                 If IsMouseDown Then
                     Me.WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(11, IntPtr)
+                m.Result = CType(HTRIGHT, IntPtr)
             ElseIf BottomForm(Me).Contains(p) Then
                 If IsMouseDown Then
                     Me.WindowState = FormWindowState.Normal
                 End If
-                m.Result = CType(15, IntPtr)
+                m.Result = CType(HTBOTTOM, IntPtr)
             End If
         End If
     End Sub

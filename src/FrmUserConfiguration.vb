@@ -136,28 +136,28 @@ Public Class FrmUserConfiguration
                 ' A resize that starts while maximized drops the form to Normal first, so the drag
                 ' resizes the restored bounds.
                 If IsMouseDown = True Then Me.WindowState = FormWindowState.Normal
-                m.Result = CType(13, IntPtr)
+                m.Result = CType(HTTOPLEFT, IntPtr)
             ElseIf TopRightForm(Me).X >= pos.X - 5 And TopRightForm(Me).X <= pos.X + 5 And TopRightForm(Me).Y >= pos.Y - 5 And TopRightForm(Me).Y <= pos.Y + 5 Then
                 If IsMouseDown = True Then Me.WindowState = FormWindowState.Normal
-                m.Result = CType(14, IntPtr)
+                m.Result = CType(HTTOPRIGHT, IntPtr)
             ElseIf BottomLeftForm(Me).Contains(pos) Then
                 If IsMouseDown = True Then Me.WindowState = FormWindowState.Normal
-                m.Result = CType(16, IntPtr)
+                m.Result = CType(HTBOTTOMLEFT, IntPtr)
             ElseIf BottomRightForm(Me).Contains(pos) Then
                 If IsMouseDown = True Then Me.WindowState = FormWindowState.Normal
-                m.Result = CType(17, IntPtr)
+                m.Result = CType(HTBOTTOMRIGHT, IntPtr)
             ElseIf TopForm(Me).Contains(pos) Then
                 If IsMouseDown = True Then Me.WindowState = FormWindowState.Normal
-                m.Result = CType(12, IntPtr)
+                m.Result = CType(HTTOP, IntPtr)
             ElseIf LeftForm(Me).Contains(pos) Then
                 If IsMouseDown = True Then Me.WindowState = FormWindowState.Normal
-                m.Result = CType(10, IntPtr)
+                m.Result = CType(HTLEFT, IntPtr)
             ElseIf RightForm(Me).Contains(pos) Then
                 If IsMouseDown = True Then Me.WindowState = FormWindowState.Normal
-                m.Result = CType(11, IntPtr)
+                m.Result = CType(HTRIGHT, IntPtr)
             ElseIf BottomForm(Me).Contains(pos) Then
                 If IsMouseDown = True Then Me.WindowState = FormWindowState.Normal
-                m.Result = CType(15, IntPtr)
+                m.Result = CType(HTBOTTOM, IntPtr)
             End If
         End If
     End Sub
