@@ -99,8 +99,6 @@ Public Class FrmAddNewCar
             Next
         ElseIf EditMode = "Edit" Then
             For i = 0 To SetupCrossRefs.Count - 1
-                Dim gSetupFolder = New DirectoryInfo(TxtSetupFolder.Text).Name
-                Dim gUniqueKey = TxtCarAbbreviation.Text & " - " & gSetupFolder
                 ' SetupCrossRef still has the abbreviation and folder from before the edit, because
                 ' Save has not assigned the new values yet. This stops the entry being edited from
                 ' clashing with itself, while other entries with the same abbreviation are checked.
@@ -230,7 +228,6 @@ Public Class FrmAddNewCar
             Dim working As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim workingSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, working.Width, working.Height)
-            MaximizedBounds = MaximizedBounds
             ' Capping MaximumSize to the working area keeps the maximized form off the taskbar.
             ' The cap stays in force after restoring.
             MaximumSize = workingSize
@@ -265,7 +262,6 @@ Public Class FrmAddNewCar
             Dim working As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim workingSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, working.Width, working.Height)
-            MaximizedBounds = MaximizedBounds
             MaximumSize = workingSize
             WindowState = FormWindowState.Maximized
         End If
@@ -298,7 +294,6 @@ Public Class FrmAddNewCar
             Dim working As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim workingSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, working.Width, working.Height)
-            MaximizedBounds = MaximizedBounds
             MaximumSize = workingSize
             WindowState = FormWindowState.Maximized
         End If
@@ -311,7 +306,6 @@ Public Class FrmAddNewCar
             Dim working As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim workingSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, working.Width, working.Height)
-            MaximizedBounds = MaximizedBounds
             MaximumSize = workingSize
             WindowState = FormWindowState.Maximized
         End If
@@ -352,7 +346,6 @@ Public Class FrmAddNewCar
             Dim working As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim workingSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, working.Width, working.Height)
-            MaximizedBounds = MaximizedBounds
             MaximumSize = workingSize
             WindowState = FormWindowState.Maximized
         End If

@@ -132,7 +132,6 @@ Public Class FrmDebug
             ' MaximumSize stays set after a restore, so normal resizing is also capped at the
             ' working-area size.
             Me.MaximizedBounds = New Rectangle(0, 0, workingRectangle.Width, workingRectangle.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             ' Capping the size at the working area keeps the maximized form off the taskbar.
             Me.MaximumSize = workingSize
             Me.WindowState = FormWindowState.Maximized
@@ -172,7 +171,6 @@ Public Class FrmDebug
             Dim workingSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, workingRectangle.Width, workingRectangle.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = workingSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -208,7 +206,6 @@ Public Class FrmDebug
             Dim workingSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, workingRectangle.Width, workingRectangle.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = workingSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -226,7 +223,6 @@ Public Class FrmDebug
             Dim workingSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, workingRectangle.Width, workingRectangle.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = workingSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -273,7 +269,6 @@ Public Class FrmDebug
             Dim workingSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, workingRectangle.Width, workingRectangle.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = workingSize
             Me.WindowState = FormWindowState.Maximized
         End If

@@ -291,7 +291,6 @@ Public Class FrmDownloadNewConfig
             ' The bounds are set to the working-area size so the borderless window does not cover
             ' the taskbar when maximized.
             Me.MaximizedBounds = New Rectangle(0, 0, screen.Width, screen.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = maxSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -329,7 +328,6 @@ Public Class FrmDownloadNewConfig
             Dim maxSize As Size = System.Windows.Forms.Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, screen.Width, screen.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = maxSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -367,7 +365,6 @@ Public Class FrmDownloadNewConfig
             Dim maxSize As Size = System.Windows.Forms.Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, screen.Width, screen.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = maxSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -384,7 +381,6 @@ Public Class FrmDownloadNewConfig
             Dim maxSize As Size = System.Windows.Forms.Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, screen.Width, screen.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = maxSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -432,7 +428,6 @@ Public Class FrmDownloadNewConfig
             Dim maxSize As Size = System.Windows.Forms.Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, screen.Width, screen.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = maxSize
             Me.WindowState = FormWindowState.Maximized
         End If

@@ -274,8 +274,6 @@ Public Class FrmLogin
                 ' The maximized size is the screen's working area, so the borderless window does
                 ' not cover the taskbar when maximized.
                 Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
-                ' MAXIMIZE
-                Me.MaximizedBounds = Me.MaximizedBounds
 
                 ' MaximumSize is also capped to the working area, which limits later resizing too.
                 Me.MaximumSize = maxsize
@@ -324,8 +322,6 @@ Public Class FrmLogin
                 Dim maxsize As Size = Screen.FromHandle(Handle).WorkingArea.Size
 
                 Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
-                ' MAXIMIZE
-                Me.MaximizedBounds = Me.MaximizedBounds
 
                 Me.MaximumSize = maxsize
                 Me.WindowState = FormWindowState.Maximized
@@ -373,8 +369,6 @@ Public Class FrmLogin
                 Dim maxsize As Size = Screen.FromHandle(Handle).WorkingArea.Size
 
                 Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
-                ' MAXIMIZE
-                Me.MaximizedBounds = Me.MaximizedBounds
 
                 Me.MaximumSize = maxsize
                 Me.WindowState = FormWindowState.Maximized
@@ -395,8 +389,6 @@ Public Class FrmLogin
             Dim maxsize As Size = Screen.FromHandle(Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
-            ' MAXIMIZE
-            Me.MaximizedBounds = Me.MaximizedBounds
 
             ' Minimized also goes straight to maximized here, using the same working-area bounds
             ' as a double-click.
@@ -454,8 +446,6 @@ Public Class FrmLogin
                 Dim maxsize As Size = Screen.FromHandle(Handle).WorkingArea.Size
 
                 Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
-                ' MAXIMIZE
-                Me.MaximizedBounds = Me.MaximizedBounds
 
                 Me.MaximumSize = maxsize
                 Me.WindowState = FormWindowState.Maximized

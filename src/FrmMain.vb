@@ -429,12 +429,8 @@ Public Class FrmMain
         Dim ReturnCount As Integer = 0
 
         Try
-            ' Collection to loop over later 
-            Dim collection As New ArrayList
             'Find each File
             Dim myFiles = System.IO.Directory.GetFiles(Path)
-            'Add Files to array
-            collection.AddRange(myFiles)
 
             For Each sub_folder In myFiles
                 'if it's a .zip file
@@ -588,16 +584,12 @@ Public Class FrmMain
     ''' </summary>
     Private Function ReadEachFileInFolderByExtension(Path As String, AllowedExtensions() As String)
         WriteToDebugListBox("Read Each File in Folder by Extension")
-        ' Collection to loop over later 
-        Dim collection As New ArrayList
         Dim CheckExtension As String
         Dim ReturnList As New List(Of String)
 
         Try
             'Find each File
             Dim myFiles = System.IO.Directory.GetFiles(Path)
-            'Add Files to array
-            collection.AddRange(myFiles)
 
             For Each sub_folder In myFiles
                 CheckExtension = System.IO.Path.GetExtension(sub_folder).ToUpper
@@ -817,8 +809,6 @@ Public Class FrmMain
             Return False
         End If
 
-        Dim tmp As Integer = 0
-
         'Move File
         Try
             'Check if the location exists
@@ -849,8 +839,6 @@ Public Class FrmMain
         If OtherFolderPath = "" Then
             Return False
         End If
-
-        Dim tmp As Integer = 0
 
         'Move File
         Try
@@ -1140,7 +1128,6 @@ Public Class FrmMain
             ' Maximized size is limited to the working area of the current screen, so the
             ' maximized window leaves the taskbar visible.
             Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = MinSize
             Me.WindowState = FormWindowState.Maximized
 
@@ -1186,7 +1173,6 @@ Public Class FrmMain
                 MinSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
                 Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-                Me.MaximizedBounds = Me.MaximizedBounds
                 Me.MaximumSize = MinSize
                 Me.WindowState = FormWindowState.Maximized
             End If
@@ -1228,7 +1214,6 @@ Public Class FrmMain
                 MinSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
                 Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-                Me.MaximizedBounds = Me.MaximizedBounds
                 Me.MaximumSize = MinSize
                 Me.WindowState = FormWindowState.Maximized
             End If
@@ -1247,7 +1232,6 @@ Public Class FrmMain
             MinSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = MinSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -1298,7 +1282,6 @@ Public Class FrmMain
                 MinSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
                 Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-                Me.MaximizedBounds = Me.MaximizedBounds
                 Me.MaximumSize = MinSize
                 Me.WindowState = FormWindowState.Maximized
             End If

@@ -364,7 +364,6 @@ Public Class FrmMasterConfig
                 ' Sizing MaximizedBounds and MaximumSize to the working area keeps a borderless
                 ' maximized window off the taskbar.
                 Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
-                Me.MaximizedBounds = Me.MaximizedBounds
                 Me.MaximumSize = WorkingAreaSize
                 Me.WindowState = FormWindowState.Maximized
             End If
@@ -402,7 +401,6 @@ Public Class FrmMasterConfig
                 Dim WorkingArea As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
                 Dim WorkingAreaSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
                 Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
-                Me.MaximizedBounds = Me.MaximizedBounds
                 Me.MaximumSize = WorkingAreaSize
                 Me.WindowState = FormWindowState.Maximized
             End If
@@ -441,7 +439,6 @@ Public Class FrmMasterConfig
                 Dim WorkingArea As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
                 Dim WorkingAreaSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
                 Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
-                Me.MaximizedBounds = Me.MaximizedBounds
                 Me.MaximumSize = WorkingAreaSize
                 Me.WindowState = FormWindowState.Maximized
             End If
@@ -455,7 +452,6 @@ Public Class FrmMasterConfig
             Dim WorkingArea As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim WorkingAreaSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
-            Me.MaximizedBounds = Me.MaximizedBounds
             Me.MaximumSize = WorkingAreaSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -501,7 +497,6 @@ Public Class FrmMasterConfig
                 Dim WorkingArea As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
                 Dim WorkingAreaSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
                 Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
-                Me.MaximizedBounds = Me.MaximizedBounds
                 Me.MaximumSize = WorkingAreaSize
                 Me.WindowState = FormWindowState.Maximized
             End If

@@ -204,7 +204,6 @@ Public Class FrmUserConfiguration
             Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximizedBounds = MaximizedBounds
             Me.MaximumSize = MyNewScreenMaximumSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -239,7 +238,6 @@ Public Class FrmUserConfiguration
             Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximizedBounds = MaximizedBounds
             Me.MaximumSize = MyNewScreenMaximumSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -273,7 +271,6 @@ Public Class FrmUserConfiguration
             Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximizedBounds = MaximizedBounds
             Me.MaximumSize = MyNewScreenMaximumSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -289,7 +286,6 @@ Public Class FrmUserConfiguration
             Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximizedBounds = MaximizedBounds
             Me.MaximumSize = MyNewScreenMaximumSize
             Me.WindowState = FormWindowState.Maximized
         End If
@@ -331,7 +327,6 @@ Public Class FrmUserConfiguration
             Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
             Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
             MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximizedBounds = MaximizedBounds
             Me.MaximumSize = MyNewScreenMaximumSize
             Me.WindowState = FormWindowState.Maximized
         End If
