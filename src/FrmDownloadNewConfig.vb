@@ -83,19 +83,19 @@ Public Class FrmDownloadNewConfig
                 If TxtUrl.Text.Contains("dl=0") Then
                     TxtUrl.Text = TxtUrl.Text.Replace("dl=0", "dl=1")
                 Else
-                    Dim tipo As String
+                    Dim Separator As String
                     ' A link that already has a query gets "&", for example "...x.dat?rlkey=k"
                     ' becomes "...x.dat?rlkey=k&dl=1". A link without one gets "?".
                     If TxtUrl.Text.Contains("?") Then
-                        tipo = "&"
+                        Separator = "&"
                     Else
-                        tipo = "?"
+                        Separator = "?"
                     End If
 
                     ' A link that already asks for dl=1 is left unchanged.
                     If TxtUrl.Text.Contains("dl=1") Then
                     Else
-                        TxtUrl.Text &= tipo & "dl=1"
+                        TxtUrl.Text &= Separator & "dl=1"
                     End If
                 End If
 
@@ -170,7 +170,7 @@ Public Class FrmDownloadNewConfig
         Me.Close()
     End Sub
 
-    Private Sub FrmLogin_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub FrmDownloadNewConfig_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             BtnDownload.PerformClick()
         End If

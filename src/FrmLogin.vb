@@ -12,12 +12,12 @@ Public Class FrmLogin
         CenterToScreen()
         LoadWindowPosition(Me, My.Settings.FrmLoginPosition, My.Settings.FrmLoginSize, My.Settings.FrmLoginState)
 
-        Dim TopBorderToolTip As New ToolTip()
-        TopBorderToolTip.SetToolTip(PicClose, "Close")
-        Dim LeftBorderToolTip As New ToolTip()
-        LeftBorderToolTip.SetToolTip(PicMax, "Maximize/Restore")
-        Dim RightBorderToolTip As New ToolTip()
-        RightBorderToolTip.SetToolTip(PicMin, "Minimize")
+        Dim ToolTipClose As New ToolTip()
+        ToolTipClose.SetToolTip(PicClose, "Close")
+        Dim ToolTipMax As New ToolTip()
+        ToolTipMax.SetToolTip(PicMax, "Maximize/Restore")
+        Dim ToolTipMin As New ToolTip()
+        ToolTipMin.SetToolTip(PicMin, "Minimize")
 
         ' Lets Enter pressed in a text box reach FrmLogin_KeyDown.
         Me.KeyPreview = True
@@ -268,12 +268,12 @@ Public Class FrmLogin
         Else
             If Me.WindowState = FormWindowState.Normal Then ' CHECK IF WINDOW IS NORMAL
                 ' SAVE BOUNDS
-                Dim temp As Rectangle = Screen.FromHandle(Handle).WorkingArea
+                Dim WorkingArea As Rectangle = Screen.FromHandle(Handle).WorkingArea
                 Dim maxsize As Size = Screen.FromHandle(Handle).WorkingArea.Size
 
                 ' The maximized size is the screen's working area, so the borderless window does
                 ' not cover the taskbar when maximized.
-                Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
+                Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
 
                 ' MaximumSize is also capped to the working area, which limits later resizing too.
                 Me.MaximumSize = maxsize
@@ -318,10 +318,10 @@ Public Class FrmLogin
         Else
             If Me.WindowState = FormWindowState.Normal Then ' CHECK IF WINDOW IS NORMAL
                 ' SAVE BOUNDS
-                Dim temp As Rectangle = Screen.FromHandle(Handle).WorkingArea
+                Dim WorkingArea As Rectangle = Screen.FromHandle(Handle).WorkingArea
                 Dim maxsize As Size = Screen.FromHandle(Handle).WorkingArea.Size
 
-                Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
+                Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
 
                 Me.MaximumSize = maxsize
                 Me.WindowState = FormWindowState.Maximized
@@ -365,10 +365,10 @@ Public Class FrmLogin
         Else
             If Me.WindowState = FormWindowState.Normal Then ' CHECK IF WINDOW IS NORMAL
                 ' SAVE BOUNDS
-                Dim temp As Rectangle = Screen.FromHandle(Handle).WorkingArea
+                Dim WorkingArea As Rectangle = Screen.FromHandle(Handle).WorkingArea
                 Dim maxsize As Size = Screen.FromHandle(Handle).WorkingArea.Size
 
-                Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
+                Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
 
                 Me.MaximumSize = maxsize
                 Me.WindowState = FormWindowState.Maximized
@@ -385,10 +385,10 @@ Public Class FrmLogin
             Me.WindowState = FormWindowState.Normal
         ElseIf Me.WindowState = FormWindowState.Normal Or Me.WindowState = FormWindowState.Minimized Then
             ' SAVE BOUNDS
-            Dim temp As Rectangle = Screen.FromHandle(Handle).WorkingArea
+            Dim WorkingArea As Rectangle = Screen.FromHandle(Handle).WorkingArea
             Dim maxsize As Size = Screen.FromHandle(Handle).WorkingArea.Size
 
-            Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
+            Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
 
             ' Minimized also goes straight to maximized here, using the same working-area bounds
             ' as a double-click.
@@ -442,10 +442,10 @@ Public Class FrmLogin
         Else
             If Me.WindowState = FormWindowState.Normal Then ' CHECK IF WINDOW IS NORMAL
                 ' SAVE BOUNDS
-                Dim temp As Rectangle = Screen.FromHandle(Handle).WorkingArea
+                Dim WorkingArea As Rectangle = Screen.FromHandle(Handle).WorkingArea
                 Dim maxsize As Size = Screen.FromHandle(Handle).WorkingArea.Size
 
-                Me.MaximizedBounds = New Rectangle(0, 0, temp.Width, temp.Height)
+                Me.MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
 
                 Me.MaximumSize = maxsize
                 Me.WindowState = FormWindowState.Maximized

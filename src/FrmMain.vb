@@ -432,13 +432,13 @@ Public Class FrmMain
             'Find each File
             Dim myFiles = System.IO.Directory.GetFiles(Path)
 
-            For Each sub_folder In myFiles
+            For Each FilePath In myFiles
                 'if it's a .zip file
-                If System.IO.Path.GetExtension(sub_folder).ToUpper = ".ZIP" Then
-                    UnzipEachFile(sub_folder, TempFolder, True)
+                If System.IO.Path.GetExtension(FilePath).ToUpper = ".ZIP" Then
+                    UnzipEachFile(FilePath, TempFolder, True)
                     ' A zip that failed to unpack is not deleted and not counted, or the caller's
                     ' passes would find it again and never end.
-                    If Not System.IO.File.Exists(sub_folder) Then ReturnCount += 1
+                    If Not System.IO.File.Exists(FilePath) Then ReturnCount += 1
                 End If
             Next
 
@@ -467,11 +467,11 @@ Public Class FrmMain
             collection.AddRange(myFiles)
 
 
-            For Each sub_folder As String In collection
+            For Each FilePath As String In collection
                 'it's a .sto file
-                If Path.GetExtension(sub_folder).ToUpper = ".STO" Then
+                If Path.GetExtension(FilePath).ToUpper = ".STO" Then
                     'Move setup files to the setups folder.
-                    My.Computer.FileSystem.MoveFile(sub_folder, FromPath & "\setups\" & Path.GetFileName(sub_folder), FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
+                    My.Computer.FileSystem.MoveFile(FilePath, FromPath & "\setups\" & Path.GetFileName(FilePath), FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
                     ReturnCount += 1
                 End If
             Next
@@ -503,14 +503,14 @@ Public Class FrmMain
             'Add Files to array
             collection.AddRange(myFiles)
 
-            For Each sub_folder As String In collection
+            For Each FilePath As String In collection
                 'it's a setup file
-                CheckExtension = System.IO.Path.GetExtension(sub_folder).ToUpper
+                CheckExtension = System.IO.Path.GetExtension(FilePath).ToUpper
                 ' The extension is upper-cased before the lookup, so the match ignores case, and
                 ' ExtArr entries must be upper case with a leading dot.
                 If ExtArr.Contains(CheckExtension) Then
                     'Move setup files to the root level of the temp folder.
-                    My.Computer.FileSystem.MoveFile(sub_folder, TempFolder & "/" & System.IO.Path.GetFileName(sub_folder), FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
+                    My.Computer.FileSystem.MoveFile(FilePath, TempFolder & "/" & System.IO.Path.GetFileName(FilePath), FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
                     ReturnCount += 1
                 End If
             Next
@@ -591,12 +591,12 @@ Public Class FrmMain
             'Find each File
             Dim myFiles = System.IO.Directory.GetFiles(Path)
 
-            For Each sub_folder In myFiles
-                CheckExtension = System.IO.Path.GetExtension(sub_folder).ToUpper
+            For Each FilePath In myFiles
+                CheckExtension = System.IO.Path.GetExtension(FilePath).ToUpper
                 ' AllowedExtensions must be upper case with a leading dot, because the file's
                 ' extension is upper-cased before the comparison.
                 If AllowedExtensions.Contains(CheckExtension) Then
-                    ReturnList.Add(System.IO.Path.GetFileName(sub_folder))
+                    ReturnList.Add(System.IO.Path.GetFileName(FilePath))
                 End If
             Next
 
@@ -1119,16 +1119,16 @@ Public Class FrmMain
         ElseIf Me.WindowState = FormWindowState.Normal Then
 
             Dim RectBound As Rectangle
-            Dim MinSize As Size
+            Dim MaxSize As Size
 
             RectBound = Screen.FromHandle(Me.Handle).WorkingArea
             'Gets the size of the work area
-            MinSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
+            MaxSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             ' Maximized size is limited to the working area of the current screen, so the
             ' maximized window leaves the taskbar visible.
             Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-            Me.MaximumSize = MinSize
+            Me.MaximumSize = MaxSize
             Me.WindowState = FormWindowState.Maximized
 
         End If
@@ -1166,14 +1166,14 @@ Public Class FrmMain
         Else
             If Me.WindowState = FormWindowState.Normal Then
                 Dim RectBound As Rectangle
-                Dim MinSize As Size
+                Dim MaxSize As Size
 
                 RectBound = Screen.FromHandle(Me.Handle).WorkingArea
                 'Gets the size of the work area
-                MinSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
+                MaxSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
                 Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-                Me.MaximumSize = MinSize
+                Me.MaximumSize = MaxSize
                 Me.WindowState = FormWindowState.Maximized
             End If
         End If
@@ -1207,14 +1207,14 @@ Public Class FrmMain
         Else
             If Me.WindowState = FormWindowState.Normal Then
                 Dim RectBound As Rectangle
-                Dim MinSize As Size
+                Dim MaxSize As Size
 
                 RectBound = Screen.FromHandle(Me.Handle).WorkingArea
                 'Gets the size of the work area
-                MinSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
+                MaxSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
                 Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-                Me.MaximumSize = MinSize
+                Me.MaximumSize = MaxSize
                 Me.WindowState = FormWindowState.Maximized
             End If
         End If
@@ -1225,14 +1225,14 @@ Public Class FrmMain
             Me.WindowState = FormWindowState.Normal
         ElseIf Me.WindowState = FormWindowState.Normal Or Me.WindowState = FormWindowState.Minimized Then
             Dim RectBound As Rectangle
-            Dim MinSize As Size
+            Dim MaxSize As Size
 
             RectBound = Screen.FromHandle(Me.Handle).WorkingArea
             'Gets the size of the work area
-            MinSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
+            MaxSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
             Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-            Me.MaximumSize = MinSize
+            Me.MaximumSize = MaxSize
             Me.WindowState = FormWindowState.Maximized
         End If
     End Sub
@@ -1275,14 +1275,14 @@ Public Class FrmMain
         Else
             If Me.WindowState = FormWindowState.Normal Then
                 Dim RectBound As Rectangle
-                Dim MinSize As Size
+                Dim MaxSize As Size
 
                 RectBound = Screen.FromHandle(Me.Handle).WorkingArea
                 'Gets the size of the work area
-                MinSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
+                MaxSize = Screen.FromHandle(Me.Handle).WorkingArea.Size
 
                 Me.MaximizedBounds = New Rectangle(0, 0, RectBound.Width, RectBound.Height)
-                Me.MaximumSize = MinSize
+                Me.MaximumSize = MaxSize
                 Me.WindowState = FormWindowState.Maximized
             End If
         End If

@@ -108,13 +108,13 @@ Public Class FrmMasterConfig
 
     End Sub
 
-    Private Sub AddGroupBoxFormChangedHanlder(ThisGroupBox As GroupBox)
+    Private Sub AddGroupBoxFormChangedHandler(ThisGroupBox As GroupBox)
         Dim ctrl As Control
         ' Recursion reaches GroupBoxes nested at any depth. Controls inside other containers, such
         ' as Panels, are not wired.
         For Each ctrl In ThisGroupBox.Controls
             If TypeOf ctrl Is GroupBox Then
-                AddGroupBoxFormChangedHanlder(ctrl)
+                AddGroupBoxFormChangedHandler(ctrl)
             End If
             If TypeOf ctrl Is CheckBox Then
                 AddHandler CType(ctrl, CheckBox).CheckedChanged,
@@ -135,7 +135,7 @@ Public Class FrmMasterConfig
         ' RadioButton or TextBox change then sets FormChanged.
         For Each ctrl In Me.Controls
             If TypeOf ctrl Is GroupBox Then
-                AddGroupBoxFormChangedHanlder(ctrl)
+                AddGroupBoxFormChangedHandler(ctrl)
             End If
             If TypeOf ctrl Is CheckBox Then
                 AddHandler CType(ctrl, CheckBox).CheckedChanged,
@@ -175,7 +175,7 @@ Public Class FrmMasterConfig
 
     End Sub
 
-    Private Sub TxtCarPreFix_LostFocus(sender As Object, e As EventArgs) Handles TxtCarSetupFolder.LostFocus
+    Private Sub TxtCarSetupFolder_LostFocus(sender As Object, e As EventArgs) Handles TxtCarSetupFolder.LostFocus
 
         For S As Integer = 0 To SetupCrossRefs.Count - 1
 

@@ -15,14 +15,14 @@ Public Class FrmUserConfiguration
         ' new edges instead of being left behind.
         Me.ResizeRedraw = True
 
-        Dim ayuda As New ToolTip()
-        ayuda.SetToolTip(PicClose, "Close")
+        Dim ToolTipClose As New ToolTip()
+        ToolTipClose.SetToolTip(PicClose, "Close")
 
-        Dim ayuda2 As New ToolTip()
-        ayuda2.SetToolTip(PicMax, "Maximize/Restore")
+        Dim ToolTipMax As New ToolTip()
+        ToolTipMax.SetToolTip(PicMax, "Maximize/Restore")
 
-        Dim ayuda3 As New ToolTip()
-        ayuda3.SetToolTip(PicMin, "Minimize")
+        Dim ToolTipMin As New ToolTip()
+        ToolTipMin.SetToolTip(PicMin, "Minimize")
 
         ' The labels show the stored paths exactly as saved, with no check that the folders still
         ' exist.
@@ -201,10 +201,10 @@ Public Class FrmUserConfiguration
             ' Maximizing is bounded to the working area of the screen the form is on, and
             ' MaximumSize is capped to it. Without this, a borderless form would cover the whole
             ' screen.
-            Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
-            Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
-            MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximumSize = MyNewScreenMaximumSize
+            Dim WorkingArea As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
+            Dim WorkingAreaSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
+            MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
+            Me.MaximumSize = WorkingAreaSize
             Me.WindowState = FormWindowState.Maximized
         End If
     End Sub
@@ -235,10 +235,10 @@ Public Class FrmUserConfiguration
         If WindowState = FormWindowState.Maximized Then
             WindowState = FormWindowState.Normal
         ElseIf Me.WindowState = FormWindowState.Normal Then
-            Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
-            Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
-            MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximumSize = MyNewScreenMaximumSize
+            Dim WorkingArea As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
+            Dim WorkingAreaSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
+            MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
+            Me.MaximumSize = WorkingAreaSize
             Me.WindowState = FormWindowState.Maximized
         End If
     End Sub
@@ -268,10 +268,10 @@ Public Class FrmUserConfiguration
         If WindowState = FormWindowState.Maximized Then
             WindowState = FormWindowState.Normal
         ElseIf Me.WindowState = FormWindowState.Normal Then
-            Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
-            Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
-            MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximumSize = MyNewScreenMaximumSize
+            Dim WorkingArea As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
+            Dim WorkingAreaSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
+            MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
+            Me.MaximumSize = WorkingAreaSize
             Me.WindowState = FormWindowState.Maximized
         End If
     End Sub
@@ -283,10 +283,10 @@ Public Class FrmUserConfiguration
         If Me.WindowState = FormWindowState.Maximized Then
             Me.WindowState = FormWindowState.Normal
         ElseIf Me.WindowState = FormWindowState.Normal Or Me.WindowState = FormWindowState.Minimized Then
-            Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
-            Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
-            MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximumSize = MyNewScreenMaximumSize
+            Dim WorkingArea As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
+            Dim WorkingAreaSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
+            MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
+            Me.MaximumSize = WorkingAreaSize
             Me.WindowState = FormWindowState.Maximized
         End If
     End Sub
@@ -324,10 +324,10 @@ Public Class FrmUserConfiguration
         If WindowState = FormWindowState.Maximized Then
             WindowState = FormWindowState.Normal
         ElseIf Me.WindowState = FormWindowState.Normal Then
-            Dim MyNewScreenSize As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
-            Dim MyNewScreenMaximumSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
-            MaximizedBounds = New Rectangle(0, 0, MyNewScreenSize.Width, MyNewScreenSize.Height)
-            Me.MaximumSize = MyNewScreenMaximumSize
+            Dim WorkingArea As Rectangle = Screen.FromHandle(Me.Handle).WorkingArea
+            Dim WorkingAreaSize As Size = Screen.FromHandle(Me.Handle).WorkingArea.Size
+            MaximizedBounds = New Rectangle(0, 0, WorkingArea.Width, WorkingArea.Height)
+            Me.MaximumSize = WorkingAreaSize
             Me.WindowState = FormWindowState.Maximized
         End If
     End Sub
