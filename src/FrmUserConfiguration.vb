@@ -52,7 +52,7 @@ Public Class FrmUserConfiguration
         LblSetupFolder.Text = My.Settings.MySetupFolder
     End Sub
 
-    Private Sub BtnReplay_Click(sender As Object, e As EventArgs) Handles BtnReplayFolderBrowse.Click
+    Private Sub BtnReplayFolderBrowse_Click(sender As Object, e As EventArgs) Handles BtnReplayFolderBrowse.Click
         Dim MyDocumentsFolderName As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
 
         Dim Dialog As New CommonOpenFileDialog
